@@ -53,6 +53,7 @@ Public Class clsZipCode
 		Else
 			FindZipCode_sub = False
 		End If
+		Find.Dispose()
 		
 	End Function
 	
@@ -65,8 +66,8 @@ Public Class clsZipCode
 			Exit Function
 		End If
 		
-		' Seven characters whose non-dash part is numeric, e.g. "123-456" passes.
-		If Not ((Len(ctlZipCode.Text) = 7) AndAlso IsNumeric(Replace(ctlZipCode.Text, "-", ""))) Then
+		' Three digits, a dash and three digits pass, e.g. "123-456".
+		If Not (ctlZipCode.Text Like "###-###") Then
 			MessageBox.Show("우편번호 형식이 잘못되었습니다.")
 			ctlZipCode.Select()
 			ValidateZipCode = False
